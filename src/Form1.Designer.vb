@@ -1,0 +1,51 @@
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuItem49 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem51 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem52 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem54 As System.Windows.Forms.MenuItem
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents MenuItem64 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem57 As System.Windows.Forms.MenuItem
+    Friend WithEvents StatusBarPanel5 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents MenuItem66 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem61 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem30 As System.Windows.Forms.MenuItem
+    Friend WithEvents SaveFileDialog2 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents StatusBarPanel4 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBarPanel3 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents MenuItem60 As System.Windows.Forms.MenuItem
+    Friend WithEvents StatusBarPanel2 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents MenuItem67 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem68 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem71 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem70 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem72 As System.Windows.Forms.MenuItem
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents ToolBarButton1 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton2 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton3 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton4 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton5 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton6 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton7 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton9 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton10 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton12 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton15 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton16 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents MenuItem75 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem77 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem78 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem53 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem82 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem4 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem5 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem6 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem7 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem8 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem65 As System.Windows.Forms.MenuItem
+End Class
