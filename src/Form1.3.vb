@@ -35,12 +35,11 @@ Partial Public Class Form1
     Dim m_ModemPort As Int32 = 0
     Dim comport As Int16 = 1
     ''' <summary>
-    ''' Executable folder, keeping its trailing backslash, e.g. "C:\Tools\app.exe" gives
-    ''' "C:\Tools\". With no backslash InStrRev returns 0 and the result is an empty string.
+    ''' Executable folder, e.g. "C:\Tools\app.exe" gives "C:\Tools"; the files beside it are
+    ''' found with Path.Combine, which also works where the separator is not a backslash.
     ''' </summary>
-    Dim path As String = Mid(Application.ExecutablePath, 1, InStrRev(Application.ExecutablePath, "\"))
+    Dim path As String = Application.StartupPath
     Public CheckConnection As Int16 = 0
-    Dim connection As New Form3
     Dim control As Int16 = 99
     ''' <summary>
     ''' The upper bound is 45, so the array holds 46 elements, indexed 0 to 45.

@@ -580,14 +580,14 @@ Partial Public Class Form1
         nbtable(1) = 20
         nbtable(0) = 20
 
-        loadface = New System.Drawing.TextureBrush(New Bitmap(path & "\images\map100face.jpg"))
+        loadface = New System.Drawing.TextureBrush(New Bitmap(IO.Path.Combine(path, "images", "map100face.jpg")))
         Module1.password(0) = 0
         Module1.password(1) = 0
         Module1.password(2) = 0
         Module1.password(3) = 0
         Module1.password(4) = 0
         Module1.password(5) = 0
-        loadface = New System.Drawing.TextureBrush(New Bitmap(path & "\images\throttleface.jpg"))
+        loadface = New System.Drawing.TextureBrush(New Bitmap(IO.Path.Combine(path, "images", "throttleface.jpg")))
         Module1.calchanged = False
         Module1.connectedicon = System.Drawing.Icon.FromHandle(New Bitmap(Imagelist1.Images.Item(13)).GetHicon)
         Module1.notconnectedicon = System.Drawing.Icon.FromHandle(New Bitmap(Imagelist1.Images.Item(15)).GetHicon)
@@ -595,7 +595,7 @@ Partial Public Class Form1
         defaultdisplay()
 
         Try
-            LogStream = New System.IO.StreamReader(path & "\logsettings.cfg")
+            LogStream = New System.IO.StreamReader(IO.Path.Combine(path, "logsettings.cfg"))
             LogStream.ReadLine()
             Module1.lograte = LogStream.ReadLine
             ' After a skipped first line and the log rate, the next 24 lines are flags; anything
@@ -613,7 +613,7 @@ Partial Public Class Form1
         End Try
 
         Try
-            ConfigStream = New System.IO.StreamReader(path & "\dralatec.cfg")
+            ConfigStream = New System.IO.StreamReader(IO.Path.Combine(path, "dralatec.cfg"))
             ConfigStream.ReadLine()
             ' The second line is a port number; the combo index is one less, so "3" selects index
             ' 2.

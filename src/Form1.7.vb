@@ -272,7 +272,7 @@ Partial Public Class Form1
         Try
             ' Opens the manual with whatever program the system has registered for PDF files. The
             ' file is looked up under a help folder inside path.
-            System.Diagnostics.Process.Start(path & "\help\ignition_manual_v2_14.pdf")
+            System.Diagnostics.Process.Start(IO.Path.Combine(path, "help", "ignition_manual_v2_14.pdf"))
         Catch
             ' Any failure to start it, such as a missing file or no registered viewer, ends up
             ' here and only shows a message.

@@ -16,7 +16,7 @@ Partial Public Class Form1
     ''' those handlers from the old one to the new one, and setting the field to Nothing detaches
     ''' them. A class-level Dim is Private, so only this class can reach these fields.
     ''' </summary>
-    Dim WithEvents connection As Form3
+    Dim WithEvents connection As New Form3
     Dim WithEvents FuelMap1 As Form2
     Dim WithEvents RealTimeDisplay As running
     Dim WithEvents SparkMap1 As form4

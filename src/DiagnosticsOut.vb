@@ -1,0 +1,5 @@
+' TEMPORARY placeholder, replaced by the real window.
+Public Class DiagnosticsOut
+    Inherits System.Windows.Forms.Form
+    Public Event closedform()
+End Class

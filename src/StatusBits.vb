@@ -1,0 +1,5 @@
+' Declarations only: no menu or caller reaches this window; Form1 names these members.
+Public Class StatusBits
+    Inherits System.Windows.Forms.Form
+    Public Event closedform()
+End Class

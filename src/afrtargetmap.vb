@@ -1,0 +1,10 @@
+' Declarations only: no menu or caller reaches this window; Form1 names these members.
+Public Class afrtargetmap
+    Inherits System.Windows.Forms.Form
+    Public Event Burn()
+    Public Event ClosedForm()
+    Public Event Write()
+    Public Event writeafrbyte()
+    Public Sub copyaxissitesin()
+    End Sub
+End Class

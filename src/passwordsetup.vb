@@ -1,0 +1,6 @@
+' TEMPORARY placeholder, replaced by the real window.
+Public Class passwordsetup
+    Inherits System.Windows.Forms.Form
+    Public Event burn()
+    Public Event closedform()
+End Class

@@ -1,0 +1,7 @@
+' Declarations only: no menu or caller reaches this window; Form1 names these members.
+Public Class runningtemp
+    Inherits System.Windows.Forms.Form
+    Public Event Burn()
+    Public Event Write()
+    Public Event closedform()
+End Class

@@ -1,0 +1,4 @@
+' Declarations only: no menu or caller reaches this window; Form1 names these members.
+Public Class transientsensor
+    Inherits System.Windows.Forms.Form
+End Class
