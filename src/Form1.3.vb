@@ -35,10 +35,10 @@ Partial Public Class Form1
     Dim m_ModemPort As Int32 = 0
     Dim comport As Int16 = 1
     ''' <summary>
-    ''' Executable folder, e.g. "C:\Tools\app.exe" gives "C:\Tools"; the files beside it are
+    ''' The program's folder, e.g. "C:\Tools\" for "C:\Tools\app.exe"; the files beside it are
     ''' found with Path.Combine, which also works where the separator is not a backslash.
     ''' </summary>
-    Dim path As String = Application.StartupPath
+    Dim path As String = AppDomain.CurrentDomain.BaseDirectory
     Public CheckConnection As Int16 = 0
     Dim control As Int16 = 99
     ''' <summary>
