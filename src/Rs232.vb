@@ -49,13 +49,16 @@ Public Class Rs232
         Try
             Do
                 n = CType(st, Stream).Read(buf, 0, buf.Length)
-                If n <= 0 OrElse st IsNot s Then Exit Do
+                If n <= 0 Then Exit Do
                 SyncLock rx
                     For i As Integer = 0 To n - 1
                         rx.Enqueue(buf(i))
                     Next
                     Monitor.PulseAll(rx)
                 End SyncLock
+                ' A read pending when the port was closed and opened again still takes the next
+                ' bytes from the pty; they are queued above for the new reader.
+                If st IsNot s Then Exit Do
             Loop
         Catch
         End Try
