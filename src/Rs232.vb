@@ -34,13 +34,15 @@ Public Class Rs232
             s = sp.BaseStream
             outp = s
         End If
-        SyncLock rx
-            rx.Clear()
-        End SyncLock
         closed = False
         Dim reader As New Thread(AddressOf ReadLoop)
         reader.IsBackground = True
         reader.Start(s)
+        ' Answers still waiting in the port from before are dropped, so the link starts in step.
+        Thread.Sleep(200)
+        SyncLock rx
+            rx.Clear()
+        End SyncLock
     End Sub
 
     Private Sub ReadLoop(ByVal st As Object)

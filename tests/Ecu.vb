@@ -92,6 +92,50 @@ Public Class Ecu
         Return OnUi(Function() Form.MdiChildren.OfType(Of T)().First())
     End Function
 
+    ''' <summary>
+    ''' Call before an action that opens message boxes or file dialogs, once for each in the order
+    ''' they open: a watcher waits for the dialog, types fileName into a file dialog's name box when
+    ''' given, and clicks the button whose text is button. Text is the last message box's text.
+    ''' </summary>
+    Public Sub AnswerDialog(ByVal button As String, Optional ByVal fileName As String = Nothing)
+        Dim before As Thread = watcher
+        watcher = New Thread(Sub()
+                                 If before IsNot Nothing Then before.Join()
+                                 Dim until As Date = Now.AddSeconds(20)
+                                 While Now < until
+                                     Try
+                                         Dim d As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                         If d IsNot Nothing Then
+                                             d.Invoke(Sub()
+                                                          Dim all As List(Of Control) = Controls(d)
+                                                          Text = String.Join(" ", all.OfType(Of Label)().Select(Function(l) l.Text))
+                                                          If fileName IsNot Nothing Then all.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
+                                                          all.OfType(Of Button)().First(Function(c) c.Text.Replace("&", "") = button).PerformClick()
+                                                      End Sub)
+                                             WaitUntil(Function() Not d.Visible)
+                                             Return
+                                         End If
+                                     Catch ex As InvalidOperationException
+                                     End Try
+                                     Thread.Sleep(100)
+                                 End While
+                             End Sub)
+        watcher.IsBackground = True
+        watcher.Start()
+    End Sub
+
+    Private watcher As Thread
+    Public Text As String
+
+    Private Function Controls(ByVal c As Control) As List(Of Control)
+        Dim all As New List(Of Control)
+        For Each child As Control In c.Controls
+            all.Add(child)
+            all.AddRange(Controls(child))
+        Next
+        Return all
+    End Function
+
     Public Function Flash(ByVal page As Integer) As Byte()
         Return ReadState("flash.bin").Skip(page * 256).Take(256).ToArray()
     End Function
