@@ -39,9 +39,9 @@ Partial Public Class Form1
         ' lograte = 0 every call writes, and with lograte = 3 every eighth call writes.
         logratectr = logratectr + 1
 
-        ' 2 ^ lograte is a Double, so the counter must land on it exactly. The reset below keeps
-        ' the counter from passing it.
-        If logratectr = 2 ^ lograte Then
+        ' The counter is reset on reaching 2 ^ lograte; >= also resets a count left above a rate
+        ' that Logging > Options has since lowered.
+        If logratectr >= 2 ^ lograte Then
 
             logratectr = 0
 
