@@ -29,7 +29,6 @@ Partial Class form4
         Me.Grid.AllowUserToAddRows = False
         Me.Grid.AllowUserToDeleteRows = False
         Me.Grid.RowHeadersWidth = 56
-        Me.Grid.RowHeadersDefaultCellStyle.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleRight
         Me.Grid.Location = New System.Drawing.Point(8, 8)
         Me.Grid.Size = New System.Drawing.Size(790, 336)
         '
