@@ -8,9 +8,9 @@ Public Class SetupTests
 
     ''' <summary>
     ''' Opens T from its menu, checks that box shows the stand-in's value, burns typed and returns
-    ''' the byte at index in the stand-in's flash; then burns the value back and closes T.
+    ''' the byte at index in the stand-in's flash, running after first; then burns the value back and closes T.
     ''' </summary>
-    Private Function Burned(Of T As Form)(ByVal menu As Func(Of Form1, MenuItem), ByVal box As Func(Of T, TextBox), ByVal burn As Func(Of T, Button), ByVal shown As String, ByVal typed As String, ByVal index As Integer) As Byte
+    Private Function Burned(Of T As Form)(ByVal menu As Func(Of Form1, MenuItem), ByVal box As Func(Of T, TextBox), ByVal burn As Func(Of T, Button), ByVal shown As String, ByVal typed As String, ByVal index As Integer, Optional ByVal after As Action = Nothing) As Byte
         Dim w As T = ecu.Open(Of T)(menu)
         Assert.Equal(shown, ecu.OnUi(Function() box(w).Text))
         Dim b As Byte
@@ -20,7 +20,9 @@ Public Class SetupTests
                          burn(w).PerformClick()
                      End Sub)
             Assert.True(ecu.Done())
-            If v = typed Then b = ecu.Flash(2)(index)
+            If v <> typed Then Continue For
+            b = ecu.Flash(2)(index)
+            If after IsNot Nothing Then after()
         Next
         ecu.OnUi(Sub() w.Close())
         Return b
@@ -32,8 +34,13 @@ Public Class SetupTests
     End Sub
 
     <Fact>
-    Public Sub SpeedSitesBurnInRpm()
-        Assert.Equal(6, Burned(Of speedsites)(Function(f) f.MenuItem29, Function(w) w.Boxes(0), Function(w) w.BurnButton, "500", "600", 0))
+    Public Sub SpeedSitesBurnInRpmAndRelabelAnOpenMap()
+        Dim map As form4 = ecu.Open(Of form4)(Function(f) f.MenuItem11)
+        Dim header As String = Nothing
+        Assert.Equal(6, Burned(Of speedsites)(Function(f) f.MenuItem29, Function(w) w.Boxes(0), Function(w) w.BurnButton, "500", "600", 0,
+                                              Sub() header = ecu.OnUi(Function() map.Grid.Columns(0).HeaderText)))
+        Assert.Equal("600", header)
+        ecu.OnUi(Sub() map.Close())
     End Sub
 
     <Fact>
@@ -125,6 +132,31 @@ Public Class SetupTests
         Assert.True(Unlocks("123456"))
         SetPassword(w, "000000")
         ecu.OnUi(Sub() w.Close())
+    End Sub
+
+    ''' <summary>Clicks Burn with text in box, answers the message, and checks that nothing is burned.</summary>
+    Private Sub Refused(ByVal box As TextBox, ByVal burn As Button, ByVal text As String)
+        ecu.AnswerDialog("OK")
+        ecu.OnUi(Sub()
+                     box.Text = text
+                     burn.PerformClick()
+                 End Sub)
+        Assert.Equal(200S, CShort(ecu.Field("control")))
+    End Sub
+
+    <Fact>
+    Public Sub AnInvalidValueIsRefusedAndNoneIsTaken()
+        Dim w As cranksensorsetup = ecu.Open(Of cranksensorsetup)(Function(f) f.MenuItem16)
+        ecu.OnUi(Sub() w.Boxes(0).Text = "30")
+        Refused(w.Boxes(3), w.BurnButton, "300")
+        Assert.Equal(36, page2(34))
+        Dim p As passwordsetup = ecu.Open(Of passwordsetup)(Function(f) f.MenuItem2)
+        Refused(p.TextBox1, p.BurnButton, "12345a")
+        Assert.Equal(0, page2(63))
+        ecu.OnUi(Sub()
+                     w.Close()
+                     p.Close()
+                 End Sub)
     End Sub
 
 End Class
