@@ -95,7 +95,8 @@ Public Class Ecu
     ''' <summary>
     ''' Call before an action that opens message boxes or file dialogs, once for each in the order
     ''' they open: a watcher waits for the dialog, types fileName into a file dialog's name box when
-    ''' given, and clicks the button whose text is button. Text is the last message box's text.
+    ''' given, and clicks the button whose text is button. Text holds the last dialog's own strings (a message
+    ''' box's text).
     ''' </summary>
     Public Sub AnswerDialog(ByVal button As String, Optional ByVal fileName As String = Nothing)
         Dim before As Thread = watcher
@@ -108,7 +109,7 @@ Public Class Ecu
                                          If d IsNot Nothing Then
                                              d.Invoke(Sub()
                                                           Dim all As List(Of Control) = Controls(d)
-                                                          Text = String.Join(" ", all.OfType(Of Label)().Select(Function(l) l.Text))
+                                                          Text = String.Join(" ", d.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(f) f.FieldType Is GetType(String)).Select(Function(f) f.GetValue(d)))
                                                           If fileName IsNot Nothing Then all.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
                                                           all.OfType(Of Button)().First(Function(c) c.Text.Replace("&", "") = button).PerformClick()
                                                       End Sub)
