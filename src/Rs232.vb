@@ -9,7 +9,7 @@ Imports System.Threading
 ''' keeps them in InputStream.
 ''' </summary>
 Public Class Rs232
-    Public Timeout As Integer = 1000
+    Public Timeout As Integer = 2000
     Public InputStream As Byte() = New Byte() {}
     Private s As Stream
     Private outp As Stream

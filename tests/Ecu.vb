@@ -45,7 +45,7 @@ Public Class Ecu
     End Sub
 
     Public Sub StopEcu()
-        socat.Kill()
+        Process.Start("kill", socat.Id.ToString()).WaitForExit()
         socat.WaitForExit()
         WaitUntil(Function() Not File.Exists(Path.Combine(Dir, "COM1")))
     End Sub
@@ -158,9 +158,6 @@ Public Class Ecu
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Try
-            socat.Kill()
-        Catch
-        End Try
+        StopEcu()
     End Sub
 End Class
