@@ -1,5 +1,21 @@
-' TEMPORARY placeholder, replaced by the real window.
+''' <summary>
+''' Output data: the outputs as text, read on Timer1.
+''' </summary>
 Public Class outputstext
-    Inherits System.Windows.Forms.Form
+
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+
     Public Event closedform()
+
+    Private Sub outputstext_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Label1.Text = channellines(8)
+    End Sub
+
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        Label2.Text = channellines(8, channels())
+    End Sub
+
 End Class

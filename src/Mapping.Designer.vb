@@ -1,0 +1,47 @@
+Partial Class Mapping
+    Inherits System.Windows.Forms.Form
+
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        RaiseEvent closedform()
+        If disposing AndAlso components IsNot Nothing Then components.Dispose()
+        MyBase.Dispose(disposing)
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
+        Me.SuspendLayout()
+        '
+        'Label1
+        '
+        Me.Label1.Location = New System.Drawing.Point(8, 8)
+        Me.Label1.Size = New System.Drawing.Size(110, 150)
+        Me.Label1.Text = "RPM" & vbCrLf & "Load" & vbCrLf & "Speed site" & vbCrLf & "Load site" & vbCrLf & "Advance" & vbCrLf & "AFR"
+        '
+        'Label2
+        '
+        Me.Label2.Location = New System.Drawing.Point(118, 8)
+        Me.Label2.Size = New System.Drawing.Size(150, 150)
+        '
+        'Timer1
+        '
+        Me.Timer1.Enabled = True
+        Me.Timer1.Interval = 200
+        '
+        'Mapping
+        '
+        Me.ClientSize = New System.Drawing.Size(276, 162)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.Label1)
+        Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 12.0!, System.Drawing.FontStyle.Bold)
+        Me.Text = "Mapping essentials"
+        Me.ResumeLayout(False)
+    End Sub
+
+End Class
