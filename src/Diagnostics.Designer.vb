@@ -21,13 +21,13 @@ Partial Class Diagnostics
         'Label1
         '
         Me.Label1.Location = New System.Drawing.Point(8, 8)
-        Me.Label1.Size = New System.Drawing.Size(88, 136)
+        Me.Label1.Size = New System.Drawing.Size(100, 144)
         Me.Label1.Text = "Identity" & vbCrLf & "Sync errors" & vbCrLf & "Output 1" & vbCrLf & "Output 2" & vbCrLf & "Rev limiter" & vbCrLf & "Launch control" & vbCrLf & "Gear cut" & vbCrLf & "Secondary maps" & vbCrLf & "Map mode" & vbCrLf & "Cranking"
         '
         'Label2
         '
-        Me.Label2.Location = New System.Drawing.Point(96, 8)
-        Me.Label2.Size = New System.Drawing.Size(160, 136)
+        Me.Label2.Location = New System.Drawing.Point(108, 8)
+        Me.Label2.Size = New System.Drawing.Size(160, 144)
         '
         'Timer1
         '
@@ -36,7 +36,7 @@ Partial Class Diagnostics
         '
         'Diagnostics
         '
-        Me.ClientSize = New System.Drawing.Size(264, 148)
+        Me.ClientSize = New System.Drawing.Size(276, 156)
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.Label1)
         Me.Text = "ECU data"

@@ -25,21 +25,21 @@ Partial Class DiagnosticsOut
         'Label1
         '
         Me.Label1.Location = New System.Drawing.Point(8, 8)
-        Me.Label1.Size = New System.Drawing.Size(88, 120)
+        Me.Label1.Size = New System.Drawing.Size(88, 128)
         '
         'Label2
         '
         Me.Label2.Location = New System.Drawing.Point(96, 8)
-        Me.Label2.Size = New System.Drawing.Size(72, 120)
+        Me.Label2.Size = New System.Drawing.Size(72, 128)
         '
         'Label3
         '
         Me.Label3.Location = New System.Drawing.Point(168, 8)
-        Me.Label3.Size = New System.Drawing.Size(72, 120)
+        Me.Label3.Size = New System.Drawing.Size(72, 128)
         '
         'Reset
         '
-        Me.Reset.Location = New System.Drawing.Point(168, 132)
+        Me.Reset.Location = New System.Drawing.Point(168, 140)
         Me.Reset.Size = New System.Drawing.Size(64, 23)
         Me.Reset.Text = "Reset"
         '
@@ -50,7 +50,7 @@ Partial Class DiagnosticsOut
         '
         'DiagnosticsOut
         '
-        Me.ClientSize = New System.Drawing.Size(240, 162)
+        Me.ClientSize = New System.Drawing.Size(240, 170)
         Me.Controls.Add(Me.Reset)
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.Label2)
