@@ -26,11 +26,12 @@ Public Class running
         g.FillEllipse(face, x, 10, 150, 150)
         g.DrawEllipse(Pens.Black, x, 10, 150, 150)
         Dim a As Double
-        For i As Integer = 0 To 11
-            a = (135 + If(i = 11, 270 * Math.Min(v, full) / full, 27 * i)) * Math.PI / 180
-            g.DrawLine(If(i = 11, New Pen(Color.Red, 3), Pens.Black), CSng(x + 75 + If(i = 11, 0, 62) * Math.Cos(a)), CSng(85 + If(i = 11, 0, 62) * Math.Sin(a)),
-                       CSng(x + 75 + 72 * Math.Cos(a)), CSng(85 + 72 * Math.Sin(a)))
+        For i As Integer = 0 To 10
+            a = (135 + 27 * i) * Math.PI / 180
+            g.DrawLine(Pens.Black, CSng(x + 75 + 62 * Math.Cos(a)), CSng(85 + 62 * Math.Sin(a)), CSng(x + 75 + 72 * Math.Cos(a)), CSng(85 + 72 * Math.Sin(a)))
         Next
+        a = (135 + 270 * Math.Min(v, full) / full) * Math.PI / 180
+        g.DrawLine(New Pen(Color.Red, 3), x + 75, 85, CSng(x + 75 + 72 * Math.Cos(a)), CSng(85 + 72 * Math.Sin(a)))
         g.DrawString(text, Font, Brushes.Black, x + 75 - g.MeasureString(text, Font).Width / 2, 130)
     End Sub
 
