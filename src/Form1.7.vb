@@ -903,6 +903,7 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub fetchsync() Handles syncform.fetchtimes
 
+        gotcranksensor = False
         control = 386
 
     End Sub
