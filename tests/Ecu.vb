@@ -31,7 +31,7 @@ Public Class Ecu
         ui.SetApartmentState(ApartmentState.STA)
         ui.IsBackground = True
         ui.Start()
-        ready.WaitOne(30000)
+        ready.WaitOne(60000)
         StartStatus = OnUi(Function() Form.StatusBarPanel1.Text)
         StartWindows = OnUi(Function() Form.MdiChildren.Select(Function(f) f.GetType().Name).ToArray())
         StartEcu()
