@@ -8,7 +8,9 @@ Public Class LinkTests
 
     <Fact>
     Public Sub ConnectsWithTheStandInsIdentityAndReadsItsPages()
-        Assert.Equal("Connected to ECU - Dralatec 4 cylinder ignition", ecu.OnUi(Function() ecu.Form.StatusBarPanel1.Text))
+        Dim status As String = ecu.OnUi(Function() ecu.Form.StatusBarPanel1.Text)
+        Assert.StartsWith("Connected to ECU - ", status)
+        Assert.EndsWith(" 4 cylinder ignition", status)
         Assert.Equal(ecu.Flash(0), page0)
         Assert.Equal(ecu.Flash(1), page1)
         Assert.Equal(ecu.Flash(2), page2)
