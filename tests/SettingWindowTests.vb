@@ -45,7 +45,7 @@ Public Class SettingWindowTests
         Dim flash As Byte() = ecu.Flash(2)
         Enter(w, boxes, typed, "Write")
         Assert.True(calchanged)
-        Assert.Equal(bytes, ecu.Ram().Skip(1 + first).Take(bytes.Length))
+        Assert.True(ecu.WaitUntil(Function() ecu.Ram().Skip(1 + first).Take(bytes.Length).SequenceEqual(bytes)))
         Assert.Equal(flash, ecu.Flash(2))
         ecu.OnUi(Sub() w.Close())
         Burns(item, boxes, first, typed, bytes)
