@@ -1,6 +1,6 @@
 ''' <summary>
-''' The setup windows' rows of boxes for consecutive page2 bytes: box i holds byte first + i in its
-''' unit, the box's Tag being its factor (1 when not set).
+''' What the setting windows' boxes and Burn and Write buttons share. In a row of boxes, box i holds
+''' page2 byte first + i in its unit, the box's Tag being its factor (1 when not set).
 ''' </summary>
 Module settingboxes
 
@@ -31,19 +31,21 @@ Module settingboxes
         Next
     End Sub
 
-    ''' <summary>
-    ''' Takes the boxes into page2 and returns True; when one is invalid it says so and takes none.
-    ''' </summary>
+    ''' <summary>Takes the boxes into page2, as the next takesettings does.</summary>
     Public Function takesettings(ByVal first As Integer, ByVal boxes() As TextBox) As Boolean
-        Dim b(boxes.Length - 1) As Integer
-        For i As Integer = 0 To boxes.Length - 1
-            b(i) = settingbyte(boxes(i), If(boxes(i).Tag, 1))
-            If b(i) < 0 Then
-                MessageBox.Show("""" & boxes(i).Text & """ is not a valid value.", "Not stored")
-                Return False
-            End If
-        Next
-        For i As Integer = 0 To boxes.Length - 1
+        Return takesettings(first, Array.ConvertAll(boxes, Function(x) settingbyte(x, If(x.Tag, 1))))
+    End Function
+
+    ''' <summary>
+    ''' Puts the bytes (settingbyte's, one per box) into page2 from index first on and returns
+    ''' True; when one of them is -1 it says so and takes none.
+    ''' </summary>
+    Public Function takesettings(ByVal first As Integer, ByVal ParamArray b() As Integer) As Boolean
+        If Array.IndexOf(b, -1) >= 0 Then
+            MsgBox("Please enter a valid number in every box.", MsgBoxStyle.Exclamation)
+            Return False
+        End If
+        For i As Integer = 0 To b.Length - 1
             page2(first + i) = b(i)
         Next
         Return True

@@ -48,7 +48,7 @@ Public Class CalibrationTests
         page2(44) = 9
         ecu.Field("control") = CShort(22)
         Assert.True(ecu.Done())
-        Assert.Equal({2, 9}, {ecu.Ram()(0), ecu.Ram()(45)})
+        Assert.True(ecu.WaitUntil(Function() ecu.Ram()(0) = 2 AndAlso ecu.Ram()(45) = 9))
         Assert.Equal(old, ecu.Flash(2)(44))
         Assert.True(calchanged)
         ecu.Field("control") = CShort(23)

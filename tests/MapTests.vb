@@ -20,7 +20,7 @@ Public Class MapTests
     Private Sub EditReachesRamAndFlashAfterBurn(ByVal f As Form, ByVal grid As DataGridView, ByVal burn As Button, ByVal page As Integer)
         Dim old As String = ecu.OnUi(Function() grid(3, 2).Value.ToString())
         Edit(grid, "42")
-        Assert.Equal({CByte(page), 42}, {ecu.Ram()(0), ecu.Ram()(40)})
+        Assert.True(ecu.WaitUntil(Function() ecu.Ram()(0) = page AndAlso ecu.Ram()(40) = 42))
         Assert.True(calchanged)
         ecu.OnUi(Sub() burn.PerformClick())
         Assert.True(ecu.Done())

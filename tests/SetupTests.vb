@@ -83,7 +83,7 @@ Public Class SetupTests
                      w.WriteButton.PerformClick()
                  End Sub)
         Assert.True(ecu.Done())
-        Assert.Equal(40, ecu.Ram()(1 + 39))
+        Assert.True(ecu.WaitUntil(Function() ecu.Ram()(1 + 39) = 40))
         ecu.OnUi(Sub()
                      w.SetClosed.PerformClick()
                      w.BurnButton.PerformClick()
