@@ -36,11 +36,13 @@ Partial Class passwordenter
         Me.TextBox1.MaxLength = 6
         Me.TextBox1.PasswordChar = "*"c
         Me.TextBox1.Size = New System.Drawing.Size(120, 20)
+        Me.TextBox1.TabIndex = 0
         '
         'OK
         '
         Me.OK.Location = New System.Drawing.Point(144, 30)
         Me.OK.Size = New System.Drawing.Size(56, 23)
+        Me.OK.TabIndex = 1
         Me.OK.Text = "OK"
         '
         'passwordenter
