@@ -51,9 +51,11 @@ Public Class logging
         For Each n As String In rows(0)
             ListView1.Columns.Add(n, 80, HorizontalAlignment.Right)
         Next
+        ListView1.BeginUpdate()
         For i As Integer = 1 To rows.Count - 1
             ListView1.Items.Add(New ListViewItem(rows(i)))
         Next
+        ListView1.EndUpdate()
     End Sub
 
     ''' <summary>Starts or stops logging as Logging > Start and Stop do.</summary>

@@ -26,6 +26,7 @@ Module mapgrid
         For i As Integer = 0 To 13
             grid.Rows(i).HeaderCell.Value = page2(18 + i).ToString()
         Next
+        grid.Invalidate()
     End Sub
 
     ''' <summary>

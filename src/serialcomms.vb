@@ -22,6 +22,7 @@ Partial Public Class Form1
                 m_CommPort.Write(ToByte("a"))
                 If m_CommPort.Read(16) < 16 Then Throw New IOException("No real-time frame")
                 decodeframe(m_CommPort.InputStream)
+                If Not ecuonline Then ui(AddressOf UpdateSBConnected)
                 Thread.Sleep(50)
             Catch
                 m_CommPort.Close()
@@ -44,7 +45,8 @@ Partial Public Class Form1
         m_CommPort.Write(ToByte("v"))
         If m_CommPort.Read(30) < 30 Then Throw New IOException("No identity")
         numcyls = System.Text.Encoding.ASCII.GetString(m_CommPort.InputStream).Trim()
-        If control = 99 Then
+        ' Pages 0-2 are read at the first connection whatever was asked while the ECU was absent.
+        If Not pagesread Then
             ui(AddressOf UpdateConnecting)
             readpage(0)
             ui(AddressOf UpdateConnecting2)
@@ -52,7 +54,8 @@ Partial Public Class Form1
             ui(AddressOf UpdateConnecting2)
             readpage(2)
             ui(AddressOf UpdateConnecting3)
-            control = 200
+            pagesread = True
+            If control = 99 Then control = 200
         End If
         ' A password in page2 bytes 58-63 (all 0 = none) must be typed before the link opens.
         If Not passwordmatches() Then
@@ -62,14 +65,13 @@ Partial Public Class Form1
             End While
             If Not passwordmatches() Then Throw New IOException("Wrong password")
         End If
-        ui(AddressOf UpdateSBConnected)
     End Sub
 
+    Private pagesread As Boolean
+
     Private Function passwordmatches() As Boolean
-        For i As Integer = 0 To 5
-            If page2(58 + i) <> 0 AndAlso page2(58 + i) <> password(i) Then Return False
-        Next
-        Return True
+        Dim stored As IEnumerable(Of Integer) = page2.Skip(58).Take(6).Select(Function(b) CInt(b))
+        Return stored.All(Function(d) d = 0) OrElse stored.SequenceEqual(password)
     End Function
 
     Private Sub closedpasswordentry() Handles passwordentryform.closedform

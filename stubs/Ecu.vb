@@ -33,6 +33,8 @@ Module Ecu
             flash(2)(35) = 1
             SaveFlash()
         End If
+        ' At power-up the RAM page holds flash page 0.
+        ram = CType(flash(0).Clone(), Byte())
         sin = Console.OpenStandardInput()
         Dim sout As Stream = Console.OpenStandardOutput()
         Do

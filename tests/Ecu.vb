@@ -34,6 +34,8 @@ Public Class Ecu
         ready.WaitOne(60000)
         StartStatus = OnUi(Function() Form.StatusBarPanel1.Text)
         StartWindows = OnUi(Function() Form.MdiChildren.Select(Function(f) f.GetType().Name).ToArray())
+        ' A request made before the ECU answers (Copy maps): the first connection still reads the pages.
+        OnUi(Sub() Form.MenuItem8.PerformClick())
         StartEcu()
         WaitUntil(Function() ecuonline, 30)
     End Sub

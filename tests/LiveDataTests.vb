@@ -61,6 +61,14 @@ Public Class LiveDataTests
         Assert.Equal("900", Lines(mm.Label2)(1))
         ecu.OnUi(Sub() mm.Reset.PerformClick())
         Assert.True(Shows(mm.Label2, 1, "3500"))
+        ' Reset while the ECU is away: the reconnect counts as online only with a new frame.
+        ecu.StopEcu()
+        ecu.OnUi(Sub() mm.Reset.PerformClick())
+        ecu.SetInputs(inputs.Select(Function(s) s.Replace("=900", "=5000")).ToArray())
+        ecu.StartEcu()
+        Assert.True(Threading.SpinWait.SpinUntil(Function() ecuonline, 30000))
+        Assert.Equal(5000, rpm)
+        Assert.True(Shows(mm.Label2, 1, "5000"))
     End Sub
 
     <Fact>

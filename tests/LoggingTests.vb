@@ -80,10 +80,15 @@ Public Class LoggingTests
 
     <Fact>
     Public Sub ViewerShowsTheLogsColumnsUnderTheirNamesAndRefusesOtherFiles()
+        ' As long as ten minutes at rate 0: the list is drawn once.
         Dim log = LogWith(0, "view.log")
+        log = log.Concat(Enumerable.Repeat(log.Last(), 12000)).ToArray()
+        File.WriteAllLines(Path.Combine(ecu.Dir, "view.log"), log)
         Dim v = ecu.Open(Of logging)(Function(f) f.MenuItem52)
         ecu.AnswerDialog("Open", Path.Combine(ecu.Dir, "view.log"))
+        Dim took As Stopwatch = Stopwatch.StartNew()
         ecu.OnUi(Sub() v.Open.PerformClick())
+        Assert.InRange(took.Elapsed.TotalSeconds, 0, 20)
         Assert.Equal({"Time", "RPM", "Load", "Coolant"}, ecu.OnUi(Function() v.ListView1.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Text).ToArray()))
         Assert.Equal(log.Skip(25).Select(Function(l) l.TrimEnd()), ecu.OnUi(Function() v.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) String.Join(" ", i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))).ToArray()))
         ecu.AnswerDialog("Open", cfg)

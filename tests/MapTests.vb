@@ -62,8 +62,14 @@ Public Class MapTests
         Dim changed As Reflection.MethodInfo = GetType(Form1).GetMethod("speedsiteschanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Dim old As Byte = page2(0)
         page2(0) = 6
+        Dim painted As Boolean = False
+        AddHandler f.Grid.Paint, Sub() painted = True
+        Assert.True(ecu.WaitUntil(Function() painted))
+        painted = False
         ecu.OnUi(Sub() changed.Invoke(ecu.Form, Nothing))
         Assert.Equal("600", ecu.OnUi(Function() f.Grid.Columns(0).HeaderText))
+        ' The open map is drawn again at once, with the new labels.
+        Assert.True(ecu.WaitUntil(Function() painted, 3))
         page2(0) = old
         ecu.OnUi(Sub() changed.Invoke(ecu.Form, Nothing))
         ecu.OnUi(Sub() f.Close())
