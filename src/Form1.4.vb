@@ -587,7 +587,7 @@ Partial Public Class Form1
         Module1.password(3) = 0
         Module1.password(4) = 0
         Module1.password(5) = 0
-        loadface = New System.Drawing.TextureBrush(New Bitmap(IO.Path.Combine(path, "images", "throttleface.jpg")))
+        throttleface = New System.Drawing.TextureBrush(New Bitmap(IO.Path.Combine(path, "images", "throttleface.jpg")))
         Module1.calchanged = False
         Module1.connectedicon = System.Drawing.Icon.FromHandle(New Bitmap(Imagelist1.Images.Item(13)).GetHicon)
         Module1.notconnectedicon = System.Drawing.Icon.FromHandle(New Bitmap(Imagelist1.Images.Item(15)).GetHicon)

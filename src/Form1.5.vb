@@ -401,6 +401,8 @@ Partial Public Class Form1
 
         End If
 
+        sf.Dispose()
+
     End Sub
 
 #End Region

@@ -105,6 +105,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub MenuItem27_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem27.Click
+        Dim kept As Byte()() = Nothing
         Try
             OpenFileDialog1.InitialDirectory = "maps"
             With OpenFileDialog1
@@ -133,11 +134,12 @@ Partial Public Class Form1
                         End If
                         Dim count2, count3, count4 As Integer
                         Dim cleanstring() As String
+                        kept = New Byte()() {page0.Clone(), page1.Clone(), page2.Clone()}
 
                         ' Each page is read as 14 lines of 18 space-separated values, the same
                         ' layout savesettings writes. A line with fewer than 18 fields throws, and
-                        ' the general handler reports the file as not compatible. Values copied
-                        ' from earlier lines stay in the page arrays.
+                        ' the general handler puts the pages back as they were and reports the
+                        ' file as not compatible.
                         Do While count4 < 14
                             cleanstring = sr.ReadLine().Split(" ")
                             For count3 = 0 To UBound(cleanstring)
@@ -182,6 +184,7 @@ Partial Public Class Form1
             End With
         Catch ex As DivideByZeroException
         Catch ex As Exception
+            If kept IsNot Nothing Then kept(0).CopyTo(page0, 0) : kept(1).CopyTo(page1, 0) : kept(2).CopyTo(page2, 0)
             MsgBox("File is not compatible with this firmware.")
         Finally
             ' Check sr again for nothing, and call Close.

@@ -23,6 +23,7 @@ Module Module1
     Public copymapsburn As Integer
     Public waitstatus As Integer
     Public loadface As System.Drawing.TextureBrush
+    Public throttleface As System.Drawing.TextureBrush
     Public m_CommPort As New Rs232
     Public page0(255) As Byte
     Public page1(255) As Byte

@@ -1,5 +1,6 @@
 ''' <summary>
-''' Dashboard: an rpm gauge and a load gauge whose face is Module1.loadface, redrawn on Timer1.
+''' Dashboard: an rpm gauge and a load gauge whose face is Module1.loadface (MAP) or throttleface
+''' (throttle, page2 32 = 1), redrawn on Timer1.
 ''' </summary>
 Public Class running
 
@@ -16,7 +17,7 @@ Public Class running
 
     Private Sub running_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         gauge(e.Graphics, 10, rpm, 10000, rpm & " rpm", Brushes.White)
-        gauge(e.Graphics, 180, loadvalue, 100, "Load " & loadvalue, loadface)
+        gauge(e.Graphics, 180, loadvalue, 100, "Load " & loadvalue, If(page2(32) = 1, throttleface, loadface))
     End Sub
 
     ''' <summary>

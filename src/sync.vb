@@ -75,8 +75,8 @@ Public Class sync
             Next
 
             ' The longest interval becomes a 275 px bar. For example, if the longest is 2000, then
-            ' 1000 counts draws 138 px.
-            denominatorscale = 275 / longest
+            ' 1000 counts draws 138 px. When every interval is zero, every bar is drawn at zero.
+            If longest > 0 Then denominatorscale = 275 / longest
 
             For times = 1 To 126
                 l = CInt((page3(times * 2) + page3(times * 2 + 1) * 256) * denominatorscale)

@@ -78,6 +78,12 @@ Public Class CalibrationTests
         Dim s As sync = ecu.Open(Of sync)(Function(f) f.MenuItem4)
         ecu.OnUi(Sub() s.Fetch.PerformClick())
         Dim lines As String() = ecu.OnUi(Function() s.TextBox1.Lines)
+        Assert.Equal(275, ecu.OnUi(Function() s.GroupBox1.Controls.OfType(Of Panel)().Max(Function(p) p.Height)))
+        ' With no teeth timed every bar falls to zero.
+        ecu.SetInputs("rpm=0")
+        ecu.OnUi(Sub() s.Fetch.PerformClick())
+        Assert.Equal(0, ecu.OnUi(Function() s.GroupBox1.Controls.OfType(Of Panel)().Max(Function(p) p.Height)))
+        ecu.SetInputs("rpm=900", "load=50", "status=0")
         ecu.OnUi(Sub() s.Close())
         Assert.Equal(126, lines.Length)
         Assert.EndsWith(" 0003.704 ms", lines(0))
