@@ -79,7 +79,9 @@ Public Class CalibrationTests
         ecu.OnUi(Sub() s.Fetch.PerformClick())
         Dim lines As String() = ecu.OnUi(Function() s.TextBox1.Lines)
         Assert.Equal(275, ecu.OnUi(Function() s.GroupBox1.Controls.OfType(Of Panel)().Max(Function(p) p.Height)))
-        ' With no teeth timed every bar falls to zero.
+        ' With no teeth timed every bar falls to zero. The pause lets Mono's window system settle the
+        ' first bars, as it does between a person's clicks.
+        Threading.Thread.Sleep(1000)
         ecu.SetInputs("rpm=0")
         ecu.OnUi(Sub() s.Fetch.PerformClick())
         Assert.Equal(0, ecu.OnUi(Function() s.GroupBox1.Controls.OfType(Of Panel)().Max(Function(p) p.Height)))

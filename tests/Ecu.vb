@@ -151,10 +151,12 @@ Public Class Ecu
     Private Function ReadState(ByVal name As String) As Byte()
         For i As Integer = 1 To 20
             Try
-                Return File.ReadAllBytes(Path.Combine(Dir, name))
+                Dim b As Byte() = File.ReadAllBytes(Path.Combine(Dir, name))
+                ' Empty while the stand-in writes it anew.
+                If b.Length > 0 Then Return b
             Catch ex As IOException
-                Thread.Sleep(50)
             End Try
+            Thread.Sleep(50)
         Next
         Return File.ReadAllBytes(Path.Combine(Dir, name))
     End Function

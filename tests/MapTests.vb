@@ -64,7 +64,10 @@ Public Class MapTests
         page2(0) = 6
         Dim painted As Boolean = False
         AddHandler f.Grid.Paint, Sub() painted = True
+        ' The window may have drawn itself before the handler was added: draw it once more and let it settle.
+        ecu.OnUi(Sub() f.Grid.Invalidate())
         Assert.True(ecu.WaitUntil(Function() painted))
+        Threading.Thread.Sleep(500)
         painted = False
         ecu.OnUi(Sub() changed.Invoke(ecu.Form, Nothing))
         Assert.Equal("600", ecu.OnUi(Function() f.Grid.Columns(0).HeaderText))
