@@ -250,18 +250,18 @@ Partial Public Class Form1
         End If
     End Sub
     Private Sub closeforms()
-        Dim Form1 As Form
+        Dim child As Form
         ' MdiChildren returns an array, so closing windows inside this loop does not change the
         ' sequence being walked. The live display, outputs and runtime windows stay open.
-        For Each Form1 In Me.MdiChildren
-            If Form1 IsNot RealTimeDisplay Then
-                If Form1 IsNot outputstextform Then
-                    If Form1 IsNot RuntimeDisplay Then
-                        Form1.Close()
+        For Each child In Me.MdiChildren
+            If child IsNot RealTimeDisplay Then
+                If child IsNot outputstextform Then
+                    If child IsNot RuntimeDisplay Then
+                        child.Close()
                     End If
                 End If
             End If
-        Next Form1
+        Next child
         ' The default layout is restored after the editors close.
         defaultdisplay()
     End Sub

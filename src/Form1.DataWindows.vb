@@ -332,11 +332,7 @@ Partial Public Class Form1
 
     End Sub
 
-    ''' <summary>
-    ''' Despite its name this opens the runtime display window, tracked by showingruntime, not the
-    ''' inputs text window.
-    ''' </summary>
-    Private Sub showinputstext()
+    Private Sub showruntimedisplay()
 
         If showingruntime = False Then
             RuntimeDisplay = New AllRuntimeData
@@ -352,7 +348,7 @@ Partial Public Class Form1
 
     Private Sub MenuItem30_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem30.Click
 
-        showinputstext()
+        showruntimedisplay()
 
     End Sub
 
@@ -511,7 +507,7 @@ Partial Public Class Form1
     ''' Runs when the load sensor changes. It refreshes the same windows as above and also the load
     ''' sites window. The timing map is reloaded through loadtheform rather than copyaxissitesin.
     ''' </summary>
-    Private Sub speedsiteschanged2() Handles loadsensorform.changeloadsensor
+    Private Sub loadsensorchanged() Handles loadsensorform.changeloadsensor
 
 
         If TuningF1 = True Then
@@ -695,10 +691,7 @@ Partial Public Class Form1
 
     End Sub
 
-    ''' <summary>
-    ''' Despite its name this only handles the mspb window closing, through closedmspb.
-    ''' </summary>
-    Private Sub mspbsetup() Handles mspbform.closedmspb
+    Private Sub closedmspb() Handles mspbform.closedmspb
 
         showingmspb = False
 
@@ -875,10 +868,7 @@ Partial Public Class Form1
 
     End Sub
 
-    ''' <summary>
-    ''' The handler name does not match the menu item it handles; it is wired to MenuItem4.
-    ''' </summary>
-    Private Sub MenuItem83_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
+    Private Sub MenuItem4_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
 
         If showingsync = 0 Then
             syncform = New sync
@@ -908,10 +898,7 @@ Partial Public Class Form1
 
     End Sub
 
-    ''' <summary>
-    ''' The handler name does not match the menu item it handles; it is wired to MenuItem5.
-    ''' </summary>
-    Private Sub MenuItem80_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
+    Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
 
         If showingtransientadvance = 0 Then
             transientadvanceform = New transientadvance
@@ -981,11 +968,11 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub MenuItem8_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem8.Click
 
-        Dim previd As Integer
+        Dim i As Integer
 
-        For previd = 0 To 255
+        For i = 0 To 255
 
-            page1(previd) = page0(previd)
+            page1(i) = page0(i)
 
         Next
 

@@ -632,7 +632,7 @@ Partial Public Class Form1
     Private Sub defaultdisplay()
 
         ShowDash()
-        showinputstext()
+        showruntimedisplay()
         showoutputstextform()
         RuntimeDisplay.Top = 5
         RuntimeDisplay.Left = 5

@@ -6,11 +6,11 @@ Imports System.Threading
 ''' The serial link behind Module1.m_CommPort. Port n is "COMn". Under Mono the port is opened as a
 ''' file, since Mono's SerialPort cannot open a pseudo-terminal; on Windows through SerialPort.
 ''' A reader thread queues what comes in; Read(count) waits up to Timeout ms for count bytes and
-''' keeps them in InputStream.
+''' keeps them in Received.
 ''' </summary>
 Public Class Rs232
     Public Timeout As Integer = 2000
-    Public InputStream As Byte() = New Byte() {}
+    Public Received As Byte() = New Byte() {}
     Private s As Stream
     Private outp As Stream
     Private sp As SerialPort
@@ -73,19 +73,19 @@ Public Class Rs232
         outp.Flush()
     End Sub
 
-    ''' <summary>Returns how many of count bytes came within Timeout; InputStream holds them.</summary>
+    ''' <summary>Returns how many of count bytes came within Timeout; Received holds them.</summary>
     Public Function Read(ByVal count As Integer) As Integer
         Dim until As Date = Now.AddMilliseconds(Timeout)
         SyncLock rx
             While rx.Count < count AndAlso Not closed AndAlso Now < until
                 Monitor.Wait(rx, 50)
             End While
-            InputStream = New Byte(Math.Min(count, rx.Count) - 1) {}
-            For i As Integer = 0 To InputStream.Length - 1
-                InputStream(i) = rx.Dequeue()
+            Received = New Byte(Math.Min(count, rx.Count) - 1) {}
+            For i As Integer = 0 To Received.Length - 1
+                Received(i) = rx.Dequeue()
             Next
         End SyncLock
-        Return InputStream.Length
+        Return Received.Length
     End Function
 
     Public Sub Close()

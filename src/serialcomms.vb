@@ -21,7 +21,7 @@ Partial Public Class Form1
                 actoncontrol()
                 m_CommPort.Write(ToByte("a"))
                 If m_CommPort.Read(16) < 16 Then Throw New IOException("No real-time frame")
-                decodeframe(m_CommPort.InputStream)
+                decodeframe(m_CommPort.Received)
                 If Not ecuonline Then ui(AddressOf UpdateSBConnected)
                 Thread.Sleep(50)
             Catch
@@ -44,7 +44,7 @@ Partial Public Class Form1
         m_CommPort.Open(comport)
         m_CommPort.Write(ToByte("v"))
         If m_CommPort.Read(30) < 30 Then Throw New IOException("No identity")
-        numcyls = System.Text.Encoding.ASCII.GetString(m_CommPort.InputStream).Trim()
+        numcyls = System.Text.Encoding.ASCII.GetString(m_CommPort.Received).Trim()
         ' Pages 0-2 are read at the first connection whatever was asked while the ECU was absent.
         If Not pagesread Then
             ui(AddressOf UpdateConnecting)
@@ -95,7 +95,7 @@ Partial Public Class Form1
         selectpage(P)
         m_CommPort.Write(ToByte("r"))
         If m_CommPort.Read(256) < 256 Then Throw New IOException("Short page")
-        m_CommPort.InputStream.CopyTo(pagedata(P), 0)
+        m_CommPort.Received.CopyTo(pagedata(P), 0)
     End Sub
 
     ''' <summary>
@@ -124,7 +124,7 @@ Partial Public Class Form1
             Case 386
                 m_CommPort.Write(ToByte("t"))
                 If m_CommPort.Read(256) < 256 Then Throw New IOException("No tooth times")
-                m_CommPort.InputStream.CopyTo(page3, 0)
+                m_CommPort.Received.CopyTo(page3, 0)
                 gotcranksensor = True
             Case Else
                 Return

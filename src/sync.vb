@@ -15,12 +15,12 @@ Public Class sync
     Public Event closedform()
     Public Event fetchtimes()
 
-    Private Buttons(126) As Panel
+    Private bars(126) As Panel
     Private Sub sync_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim i As Integer
         For i = 0 To 125
-            Buttons(i) = New Panel
-            With Buttons(i)
+            bars(i) = New Panel
+            With bars(i)
                 .Width = 2
                 .Height = 20
                 .Top = 275
@@ -29,9 +29,9 @@ Public Class sync
                 .BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
             End With
         Next
-        GroupBox1.Controls.AddRange(Buttons) ' Add all buttons to form
+        GroupBox1.Controls.AddRange(bars) ' Add all bars to the group box
         For i = 0 To 125
-            Buttons(i).BringToFront()
+            bars(i).BringToFront()
         Next
     End Sub
 
@@ -64,11 +64,11 @@ Public Class sync
                 ' count is 0.004 ms. For example, bytes 232 and 3 give 1000 counts, which is 4.000
                 ' ms.
                 time = (page3(times * 2) + page3(times * 2 + 1) * 256) * 0.004
-                TextBox1.Text = TextBox1.Text & TwoDigit(times).ToString & "                      " & ThreeDigit(time) & " ms" & vbCrLf
+                TextBox1.Text = TextBox1.Text & TwoDigit(times) & "                      " & ThreeDigit(time) & " ms" & vbCrLf
             Next
             time = (page3(252) + page3(253) * 256) * 0.004
-            TextBox1.Text = TextBox1.Text & TwoDigit(126).ToString & "                      " & ThreeDigit(time) & " ms"
-            Dim l As Integer
+            TextBox1.Text = TextBox1.Text & TwoDigit(126) & "                      " & ThreeDigit(time) & " ms"
+            Dim barheight As Integer
             longest = 0
             For times = 1 To 126
                 If longest < page3(times * 2) + page3(times * 2 + 1) * 256 Then longest = page3(times * 2) + page3(times * 2 + 1) * 256
@@ -79,10 +79,10 @@ Public Class sync
             If longest > 0 Then denominatorscale = 275 / longest
 
             For times = 1 To 126
-                l = CInt((page3(times * 2) + page3(times * 2 + 1) * 256) * denominatorscale)
-                Buttons(times - 1).Height = l
+                barheight = CInt((page3(times * 2) + page3(times * 2 + 1) * 256) * denominatorscale)
+                bars(times - 1).Height = barheight
                 ' All bars end at 295.
-                Buttons(times - 1).Top = 295 - l
+                bars(times - 1).Top = 295 - barheight
             Next
 
         Catch ex As Exception
@@ -94,9 +94,7 @@ Public Class sync
         Return x.ToString.PadLeft(2, "0"c)
     End Function
     Function ThreeDigit(ByVal x As Double) As String ' formats with 3 decimals, padded to 8 characters
-        Dim a As String
-        a = x.ToString("n3")
-        Return a.PadLeft(8, "0"c)
+        Return x.ToString("n3").PadLeft(8, "0"c)
     End Function
 
 
