@@ -12,7 +12,6 @@ Imports System.Math
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    '###MAP DEFINITIONS###########################################################
     Private WithEvents accnform As accn
     Private WithEvents f2form As fuel2form
     Private WithEvents afrtargetform As afrtargetmap
@@ -22,18 +21,14 @@ Partial Public Class Form1
     Private WithEvents speedsitesform As speedsites
     Private WithEvents AllOutputDataForm As AllOutputData
     Private WithEvents AllRuntimeFBForm As AllRuntimeFB
-    '##############################################################################
-    '###WINDOW FLAGS###############################################################
     Private WithEvents DiagnosticsForm As Diagnostics
     Private WithEvents statusbitsform As StatusBits
     Private WithEvents DiagnosticsOutForm As DiagnosticsOut
     Private WithEvents DiagnosticsInForm As DiagnosticsIn
     Private WithEvents AboutForm As About
     Private WithEvents pwmmapform As pwmmap
-    '##############################################################################
 
 
-    '###TIDYING UP FOR NEW CHILD MDI WINDOW CHANGES###############################
     Private Sub MenuItem60_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem60.Click
 
         ' Each child window is created once and tracked by its showing flag; a second menu click

@@ -12,11 +12,7 @@ Imports System.IO
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
-
-#End Region
-
-#Region " Private modules and interfaces "
+#Region " Windows "
 
     Private WithEvents dwellform As dwelltime
     Private WithEvents ctpsform As ctps
@@ -26,7 +22,7 @@ Partial Public Class Form1
 
 #End Region
 
-#Region " Save settings "
+#Region " Logging "
 
     Private Sub SaveTextToFile(ByVal a1 As String, ByVal a2 As String, ByVal a3 As String, ByVal a4 As String, ByVal a5 As String, ByVal a6 As String, _
    ByVal b1 As String, ByVal b2 As String, ByVal b3 As String, ByVal b4 As String, ByVal b5 As String, ByVal b6 As String, _
