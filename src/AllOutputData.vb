@@ -12,7 +12,7 @@ Public Class AllOutputData
 
     Private bars() As Control
     Private Sub AllOutputData_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        bars = makebars(Me, 8)
+        bars = makebars(Me)
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick

@@ -9,7 +9,6 @@ Partial Public Class Form1
         Dim sw As System.IO.StreamWriter
 
         Try
-            SaveFileDialog1.InitialDirectory = "maps"
             With SaveFileDialog1
                 .InitialDirectory = "maps"
                 .RestoreDirectory = True
@@ -107,7 +106,6 @@ Partial Public Class Form1
     Private Sub MenuItem27_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem27.Click
         Dim kept As Byte()() = Nothing
         Try
-            OpenFileDialog1.InitialDirectory = "maps"
             With OpenFileDialog1
                 .InitialDirectory = "maps"
                 .RestoreDirectory = True
@@ -117,7 +115,6 @@ Partial Public Class Form1
                     ' The file is opened before the overwrite question. If the user cancels, the
                     ' Finally block still closes it.
                     sr = New IO.StreamReader(OpenFileDialog1.OpenFile())
-                    Dim msg As String = "Do you want to continue?"   ' Define message.
                     Dim style As MsgBoxStyle = MsgBoxStyle.OKCancel   ' Define buttons.
                     Dim response As MsgBoxResult
                     Dim title As String = "Overwrite ECU settings?"   ' Define title.
@@ -216,9 +213,6 @@ Partial Public Class Form1
         End If
     End Sub
     Private Sub chkburn()
-        Dim myMethodInvokerCloseForms As New MethodInvoker(AddressOf closeforms)
-        Dim myMethodInvokerPleaseWait As New MethodInvoker(AddressOf waitform)
-        Dim myMethodInvokerClosePleaseWait As New MethodInvoker(AddressOf closewaitplease)
         ' A single write or store finishes straight away at 200. Only the multi-page sequence goes
         ' through the steps below.
         If multipleburn = False Then
@@ -231,7 +225,7 @@ Partial Public Class Form1
             waitstatus = 0
             ' The window work goes through BeginInvoke so it runs on the form's own thread. This
             ' lets chkburn be called from another thread.
-            BeginInvoke(myMethodInvokerPleaseWait)
+            BeginInvoke(New MethodInvoker(AddressOf waitform))
             If control = 3 Then
                 waitstatus = 66
                 control = 13
@@ -244,8 +238,8 @@ Partial Public Class Form1
                 multipleburn = False
                 ' Once the last page is stored, the wait window closes and the setting editors
                 ' close. This keeps them from showing values older than what was just stored.
-                BeginInvoke(myMethodInvokerClosePleaseWait)
-                BeginInvoke(myMethodInvokerCloseForms)
+                BeginInvoke(New MethodInvoker(AddressOf closewaitplease))
+                BeginInvoke(New MethodInvoker(AddressOf closeforms))
             End If
         End If
     End Sub

@@ -838,13 +838,11 @@ Partial Public Class Form1
 
     Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
 
-        ' This flag is Boolean but is tested against 0 and set to 1. VB converts 0 to False and 1
-        ' to True, so it behaves like the other showing flags.
-        If showingpasswordsetup = 0 Then
+        If showingpasswordsetup = False Then
             passwordsetupform = New passwordsetup
             passwordsetupform.MdiParent = Me
             passwordsetupform.Show()
-            showingpasswordsetup = 1
+            showingpasswordsetup = True
         Else
             passwordsetupform.BringToFront()
         End If
@@ -853,7 +851,7 @@ Partial Public Class Form1
 
     Private Sub closedpasswordsetup() Handles passwordsetupform.closedform
 
-        showingpasswordsetup = 0
+        showingpasswordsetup = False
 
     End Sub
 
@@ -865,11 +863,11 @@ Partial Public Class Form1
 
     Private Sub MenuItem4_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
 
-        If showingsync = 0 Then
+        If showingsync = False Then
             syncform = New sync
             syncform.MdiParent = Me
             syncform.Show()
-            showingsync = 1
+            showingsync = True
         Else
             syncform.BringToFront()
         End If
@@ -878,7 +876,7 @@ Partial Public Class Form1
 
     Private Sub closesync() Handles syncform.closedform
 
-        showingsync = 0
+        showingsync = False
 
     End Sub
 
@@ -895,11 +893,11 @@ Partial Public Class Form1
 
     Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
 
-        If showingtransientadvance = 0 Then
+        If showingtransientadvance = False Then
             transientadvanceform = New transientadvance
             transientadvanceform.MdiParent = Me
             transientadvanceform.Show()
-            showingtransientadvance = 1
+            showingtransientadvance = True
         Else
             transientadvanceform.BringToFront()
         End If
@@ -927,16 +925,16 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub closetransientadvance() Handles transientadvanceform.closedtransientadvance
 
-        showingtransientadvance = 0
+        showingtransientadvance = False
 
     End Sub
 
     Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem6.Click
-        If showingseqcut = 0 Then
+        If showingseqcut = False Then
             seqcutform = New seqcut
             seqcutform.MdiParent = Me
             seqcutform.Show()
-            showingseqcut = 1
+            showingseqcut = True
         Else
             seqcutform.BringToFront()
         End If
@@ -951,7 +949,7 @@ Partial Public Class Form1
 
     Private Sub closeseqcut() Handles seqcutform.closedform
 
-        showingseqcut = 0
+        showingseqcut = False
 
     End Sub
 
@@ -979,11 +977,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub MenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem7.Click
-        If showinglaunchcontrol = 0 Then
+        If showinglaunchcontrol = False Then
             launchcontrolform = New launchcontrol
             launchcontrolform.MdiParent = Me
             launchcontrolform.Show()
-            showinglaunchcontrol = 1
+            showinglaunchcontrol = True
         Else
             launchcontrolform.BringToFront()
         End If
@@ -1001,7 +999,7 @@ Partial Public Class Form1
 
     Private Sub closelaunchcontrol() Handles launchcontrolform.closedform
 
-        showinglaunchcontrol = 0
+        showinglaunchcontrol = False
 
     End Sub
 

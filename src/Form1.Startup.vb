@@ -523,8 +523,8 @@ Partial Public Class Form1
 #End Region
 
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim LogStream As Object
-        Dim ConfigStream As Object
+        Dim LogStream As System.IO.StreamReader
+        Dim ConfigStream As System.IO.StreamReader
         Dim i As Integer
         Module1.numcyls = "000000000000000000000000000000"
         ' Under a culture whose decimal separator is a comma, the thread switches to en-US so that
@@ -589,8 +589,8 @@ Partial Public Class Form1
         Module1.password(5) = 0
         throttleface = New System.Drawing.TextureBrush(New Bitmap(IO.Path.Combine(path, "images", "throttleface.jpg")))
         Module1.calchanged = False
-        Module1.connectedicon = System.Drawing.Icon.FromHandle(New Bitmap(Imagelist1.Images.Item(13)).GetHicon)
-        Module1.notconnectedicon = System.Drawing.Icon.FromHandle(New Bitmap(Imagelist1.Images.Item(15)).GetHicon)
+        Module1.connectedicon = System.Drawing.Icon.FromHandle(New Bitmap(ImageList1.Images.Item(13)).GetHicon)
+        Module1.notconnectedicon = System.Drawing.Icon.FromHandle(New Bitmap(ImageList1.Images.Item(15)).GetHicon)
 
         defaultdisplay()
 
@@ -601,13 +601,13 @@ Partial Public Class Form1
             ' After a skipped first line and the log rate, the next 24 lines are flags; anything
             ' other than "0", including a missing line, sets the flag to 1.
             For i = 0 To 23
-                If LogStream.Readline = "0" Then
+                If LogStream.ReadLine = "0" Then
                     Module1.logsettings(i) = 0
                 Else
                     Module1.logsettings(i) = 1
                 End If
             Next i
-            LogStream.close()
+            LogStream.Close()
         Catch
             MsgBox("Can't locate log settings file")
         End Try
@@ -618,7 +618,7 @@ Partial Public Class Form1
             ' The second line is a port number; the combo index is one less, so "3" selects index
             ' 2.
             comport = ConfigStream.ReadLine
-            ConfigStream.close()
+            ConfigStream.Close()
             connection.ComboBox1.SelectedIndex = comport - 1
         Catch
         End Try
@@ -666,13 +666,13 @@ Partial Public Class Form1
     Private Sub UpdateConnecting2()
         ' Three steps fill the bar: 1, 94, 187, 280.
         If connectingform.Panel2.Width < 280 Then
-            connectingform.panel2.Width = connectingform.panel2.Width + 93
+            connectingform.Panel2.Width = connectingform.Panel2.Width + 93
         End If
     End Sub
 
     Private Sub UpdateConnecting3()
         If connectingform.Panel2.Width < 280 Then
-            connectingform.panel2.Width = connectingform.panel2.Width + 93
+            connectingform.Panel2.Width = connectingform.Panel2.Width + 93
         End If
         ' The window is closed even if the bar was not yet full.
         connectingform.Close()

@@ -145,8 +145,7 @@ Partial Public Class Form1
         ' Only -1 brings up the prompt. The initial 0, or any other value, closes without
         ' asking.
         If changedcalib = -1 Then
-            Dim a As Integer = MsgBox("Do you want to save these settings to your PC?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Save calibration?")
-            If a = MsgBoxResult.Yes Then
+            If MsgBox("Do you want to save these settings to your PC?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Save calibration?") = MsgBoxResult.Yes Then
                 savesettings()
             End If
         End If

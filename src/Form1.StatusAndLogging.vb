@@ -45,16 +45,12 @@ Partial Public Class Form1
             ' skipped and the caller goes on.
             Try
 
-                Dim tmpspan As TimeSpan
-
                 ' The time column is seconds since start_time, which is set when logging starts,
-                ' so the first line reads near 0.00.
-                tmpspan = System.DateTime.Now.Subtract(start_time)
-
-                ' Each field, including the time, is followed by one space, so every line ends
-                ' with a space. For example, with only logsettings(0) and logsettings(6) set, a1 =
-                ' "900" and b1 = "14.7", the line is "12.34 900 14.7 ".
-                Tmp = tmpspan.TotalSeconds.ToString("0.00") & " "
+                ' so the first line reads near 0.00. Each field, including the time, is followed
+                ' by one space, so every line ends with a space. For example, with only
+                ' logsettings(0) and logsettings(6) set, a1 = "900" and b1 = "14.7", the line is
+                ' "12.34 900 14.7 ".
+                Tmp = System.DateTime.Now.Subtract(start_time).TotalSeconds.ToString("0.00") & " "
 
                 ' Flags 0 to 23 map in order to a1..a6, b1..b6, c1..c6 and d1..d6. A field is
                 ' written only when its flag is exactly 1. The file header lists the same 24 flags
@@ -407,8 +403,6 @@ Partial Public Class Form1
 
     Private Sub MenuItem18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         connection = New Form3
-        If (CheckConnection = 1) Then
-        End If
         ' comport is 1-based and the combo index is 0-based, so a port of 1 selects the first
         ' entry.
         connection.ComboBox1.SelectedIndex = comport - 1
@@ -804,9 +798,7 @@ Partial Public Class Form1
             ElseIf P = 8 Then
                 TmpByte = page8(CalCtr)
             End If
-            Dim data() As Byte = New Byte(0) {}
-            data(0) = TmpByte
-            m_CommPort.Write(data)
+            m_CommPort.Write(New Byte() {TmpByte})
         Next
         m_CommPort.Write(System.Text.ASCIIEncoding.ASCII.GetBytes("b"))
         m_CommPort.Read(1)

@@ -12,7 +12,7 @@ Public Class InputsText
 
     Private bars() As Control
     Private Sub InputsText_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        bars = makebars(Me, 0)
+        bars = makebars(Me)
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick

@@ -17,12 +17,6 @@ Public Class Rs232
     Private ReadOnly rx As New Queue(Of Byte)
     Private closed As Boolean = True
 
-    Public ReadOnly Property IsOpen() As Boolean
-        Get
-            Return Not closed
-        End Get
-    End Property
-
     Public Sub Open(ByVal port As Integer)
         Close()
         If Environment.OSVersion.Platform = PlatformID.Unix Then

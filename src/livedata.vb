@@ -24,8 +24,8 @@ Module livedata
         Return String.Join(vbCrLf, s)
     End Function
 
-    ''' <summary>A label and a bar under it for each of channels first to first+7, added to f.</summary>
-    Public Function makebars(ByVal f As Form, ByVal first As Integer) As Control()
+    ''' <summary>Eight labels, each with a bar under it, added to f.</summary>
+    Public Function makebars(ByVal f As Form) As Control()
         Dim c(15) As Control
         For i As Integer = 0 To 7
             c(i) = New Label With {.Location = New Point(8, 6 + i * 36), .AutoSize = True}
